@@ -1,0 +1,70 @@
+Imports System
+Imports System.IO
+Imports System.Runtime.Serialization
+Imports System.Runtime.Serialization.Formatters.Soap
+
+Namespace GearTeq
+Public Class frmClone
+    Dim objCom As Object
+
+    Public Sub New()
+        InitializeComponent()
+        AddHandler btnClone.Click, AddressOf btnClone_Click
+    End Sub
+
+    Private Sub frmClone_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    End Sub
+    Private Sub frmClone_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        frmGearTeq.blnRedraw = True
+        objGearTeq.Cursor = Windows.Forms.Cursors.Arrow
+        objGearTeq.grdData.Refresh()
+        objGearTeq.picScreen.Refresh()
+    End Sub
+    Private Sub frmAccept_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+
+        Me.grdAddComponent.Height = Me.Size.Height - 92
+        'top and left properties of the buttons 
+        Me.btnCancel.Top = Me.Size.Height - 76
+        Me.btnOpen.Top = Me.Size.Height - 76
+        Me.btnClone.Top = Me.Size.Height - 76
+
+        Me.btnCancel.Left = Me.Size.Width * 0.2 - (Me.btnCancel.Width / 2)
+        Me.btnOpen.Left = Me.Size.Width * 0.5 - (Me.btnOpen.Width / 2)
+        Me.btnClone.Left = Me.Size.Width * 0.8 - (Me.btnClone.Width / 2)
+
+    End Sub
+
+    Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen.Click
+        objGearTeq.Cursor = Windows.Forms.Cursors.AppStarting
+        frmGearTeq.blnRedraw = False
+
+        OpenFileDialog1.CheckFileExists = True
+        OpenFileDialog1.ShowReadOnly = False
+        OpenFileDialog1.Filter = "GearTeq Component *.gtc|*.gtc"
+        OpenFileDialog1.FilterIndex = 2
+        OpenFileDialog1.Title = "Open Component"
+
+        If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Dim Context As New StreamingContext(StreamingContextStates.File)
+            Dim Formatter = New System.Runtime.Serialization.Formatters.Soap.SoapFormatter(Nothing, Context)
+
+            Dim SerializationStream As New FileStream(OpenFileDialog1.FileName, FileMode.Open)
+
+            Try
+                objCom = Formatter.Deserialize(SerializationStream)
+                grdAddComponent.SelectedObject = objCom
+                btnClone.Enabled = True
+            Catch ex As Exception
+                GoTo NoGood
+            Finally
+                SerializationStream.Close()
+            End Try
+
+        Else
+NoGood:
+            btnClone.Enabled = False
+        End If
+
+    End Sub
+End Class
+End Namespace
