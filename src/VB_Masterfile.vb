@@ -115,6 +115,19 @@ Namespace GearTeq
 
         End Function
 
+        Public Overrides Function AttachEventHandlers() As Boolean
+            AddHandler iPart.DestroyNotify, AddressOf Me.PartDoc_DestroyNotify
+            AddHandler iPart.NewSelectionNotify, AddressOf Me.PartDoc_NewSelectionNotify
+            ConnectModelViews()
+        End Function
+
+        Public Overrides Function DetachEventHandlers() As Boolean
+            RemoveHandler iPart.DestroyNotify, AddressOf Me.PartDoc_DestroyNotify
+            RemoveHandler iPart.NewSelectionNotify, AddressOf Me.PartDoc_NewSelectionNotify
+            DisconnectModelViews()
+            userAddin.DetachModelEventHandler(iDocument)
+        End Function
+
         Function PartDoc_DestroyNotify() As Integer
 
             DetachEventHandlers()
@@ -139,6 +152,19 @@ Namespace GearTeq
             iDocument = iAssembly
             iSwApp = sw
 
+        End Function
+
+        Public Overrides Function AttachEventHandlers() As Boolean
+            AddHandler iAssembly.DestroyNotify, AddressOf Me.AssemblyDoc_DestroyNotify
+            AddHandler iAssembly.NewSelectionNotify, AddressOf Me.AssemblyDoc_NewSelectionNotify
+            ConnectModelViews()
+        End Function
+
+        Public Overrides Function DetachEventHandlers() As Boolean
+            RemoveHandler iAssembly.DestroyNotify, AddressOf Me.AssemblyDoc_DestroyNotify
+            RemoveHandler iAssembly.NewSelectionNotify, AddressOf Me.AssemblyDoc_NewSelectionNotify
+            DisconnectModelViews()
+            userAddin.DetachModelEventHandler(iDocument)
         End Function
 
         Function AssemblyDoc_DestroyNotify() As Integer

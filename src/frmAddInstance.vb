@@ -8,6 +8,15 @@ Public Class frmAddInstance
         AddHandler OK_Button.Click, AddressOf OK_Button_Click
     End Sub
 
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' The mate chosen is only shown; adding the instance is what OK does.
+        If ComponentActive() = ComponentActiveType.ComponentActive Then
+            objActiveComponent.intInstanceCount += 1
+        End If
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.Close()
+    End Sub
+
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()

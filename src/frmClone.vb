@@ -12,6 +12,13 @@ Public Class frmClone
         AddHandler btnClone.Click, AddressOf btnClone_Click
     End Sub
 
+    Private Sub btnClone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        colComponents.Add(objCom)
+        objActiveComponent = objCom
+        objGearTeq.grdData.SelectedObject = objCom
+        Me.Close()
+    End Sub
+
     Private Sub frmClone_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
     Private Sub frmClone_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

@@ -3,7 +3,7 @@ using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using System.Windows.Forms;
 
-namespace DraviRix
+namespace GearTeq
 {
 	public partial class frmSizing : System.Windows.Forms.Form
 	{
@@ -20,8 +20,8 @@ namespace DraviRix
 		{
 			Cursor objCursor;
 			
-			objCursor = My.MyProject.Forms.frmDraviRix.Cursor;
-			My.MyProject.Forms.frmDraviRix.Cursor = Cursors.WaitCursor;
+			objCursor = Startup.objGearTeq.Cursor;
+			Startup.objGearTeq.Cursor = Cursors.WaitCursor;
 
 			if (Conversions.ToBoolean(NewLateBinding.LateGet(sender, null, "Checked", new object[0], null, null, null)) == true)
 			{
@@ -31,13 +31,13 @@ namespace DraviRix
 			{
 				Default1.objOptions.blnShowParabolic = false;
 			}
-			My.MyProject.Forms.frmDraviRix.Cursor = objCursor;
+			Startup.objGearTeq.Cursor = objCursor;
 			
 			
 			// The redraw is skipped until this form's handle exists, for example when Checked is
 			// set before the form is shown.
 			if (this.IsHandleCreated)
-				My.MyProject.Forms.frmDraviRix.picScreen.Refresh();
+				Startup.objGearTeq.picScreen.Refresh();
 		}
 
 		void chbMinimumToothThickness_CheckedChanged(System.Object sender, System.EventArgs e)
@@ -48,13 +48,13 @@ namespace DraviRix
 			// loading is done, every change recalculates both members and redraws.
 			if (blnIsLoading == false)
 			{
-				objCursor = My.MyProject.Forms.frmDraviRix.Cursor;
-				My.MyProject.Forms.frmDraviRix.Cursor = Cursors.WaitCursor;
+				objCursor = Startup.objGearTeq.Cursor;
+				Startup.objGearTeq.Cursor = Cursors.WaitCursor;
 					mySpurSizingp.Recalculate();
 					mySpurSizingg.Recalculate();
 					UpdateTextBoxes();
-				My.MyProject.Forms.frmDraviRix.picScreen.Refresh();
-				My.MyProject.Forms.frmDraviRix.Cursor = objCursor;
+				Startup.objGearTeq.picScreen.Refresh();
+				Startup.objGearTeq.Cursor = objCursor;
 			}
 		}
 
@@ -85,14 +85,14 @@ namespace DraviRix
 			// both members. Only the recalculation and redraw wait until loading is done.
 			if (blnIsLoading == false)
 			{
-				objCursor = My.MyProject.Forms.frmDraviRix.Cursor;
-				My.MyProject.Forms.frmDraviRix.Cursor = Cursors.WaitCursor;
+				objCursor = Startup.objGearTeq.Cursor;
+				Startup.objGearTeq.Cursor = Cursors.WaitCursor;
 					mySpurSizingp.Recalculate();
 					mySpurSizingg.Recalculate();
 					UpdateTextBoxes();
 
-				My.MyProject.Forms.frmDraviRix.picScreen.Refresh();
-				My.MyProject.Forms.frmDraviRix.Cursor = objCursor;
+				Startup.objGearTeq.picScreen.Refresh();
+				Startup.objGearTeq.Cursor = objCursor;
 			}
 		}
 
@@ -117,14 +117,14 @@ namespace DraviRix
 			
 			if (blnIsLoading == false)
 			{
-				objCursor = My.MyProject.Forms.frmDraviRix.Cursor;
-				My.MyProject.Forms.frmDraviRix.Cursor = Cursors.WaitCursor;
+				objCursor = Startup.objGearTeq.Cursor;
+				Startup.objGearTeq.Cursor = Cursors.WaitCursor;
 					mySpurSizingp.Recalculate();
 					mySpurSizingg.Recalculate();
 					UpdateTextBoxes();
 				
-				My.MyProject.Forms.frmDraviRix.picScreen.Refresh();
-				My.MyProject.Forms.frmDraviRix.Cursor = objCursor;
+				Startup.objGearTeq.picScreen.Refresh();
+				Startup.objGearTeq.Cursor = objCursor;
 			}
 		}
 

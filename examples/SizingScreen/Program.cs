@@ -1,0 +1,21 @@
+using System;
+using System.Windows.Forms;
+using GearTeq;
+
+// No place in the program opens the spur sizing screen: this starts the program as Sub Main
+// does and opens the screen beside the main window once it is up.
+static class Program
+{
+    [STAThread]
+    static void Main()
+    {
+        EventHandler openSizing = null;
+        openSizing = (sender, e) =>
+        {
+            Application.Idle -= openSizing;
+            new frmSizing().Show(Startup.objGearTeq);
+        };
+        Application.Idle += openSizing;
+        Startup.Main();
+    }
+}
