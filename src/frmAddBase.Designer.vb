@@ -46,8 +46,6 @@ Partial Class frmAddBase
         '
         'frmAddBase
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnCancel
         Me.ClientSize = New System.Drawing.Size(375, 473)
         Me.Controls.Add(Me.btnCancel)

@@ -89,10 +89,10 @@ namespace GearTeq
             this.Place(this.txtFaceWidthP, "Face width (in)", 12, 240, 100);
             this.Place(this.txtStressP, "Bending stress (psi)", 12, 268, 100);
             this.Place(this.txtSafetyP, "Safety factor", 12, 296, 100);
-            this.Place(this.txtTeethG, null, 300, 212, 100);
-            this.Place(this.txtFaceWidthG, null, 300, 240, 100);
-            this.Place(this.txtStressG, null, 300, 268, 100);
-            this.Place(this.txtSafetyG, null, 300, 296, 100);
+            this.Place(this.txtTeethG, null, 132, 212, 100);
+            this.Place(this.txtFaceWidthG, null, 132, 240, 100);
+            this.Place(this.txtStressG, null, 132, 268, 100);
+            this.Place(this.txtSafetyG, null, 132, 296, 100);
             this.txtTeethP.Text = "20";
             this.txtTeethG.Text = "40";
             this.txtFaceWidthP.ReadOnly = this.txtFaceWidthG.ReadOnly = true;

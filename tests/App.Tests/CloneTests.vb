@@ -41,6 +41,7 @@ Public Class CloneTests
             dlg.Show()
             Assert.Equal({"Master<0>", "Master<1>"}, dlg.cboMatingComponent.Items.Cast(Of String)())
         End Using
+        File.Delete(strFile)
     End Sub
 
     <Fact>
@@ -53,6 +54,7 @@ Public Class CloneTests
             Assert.False(dlg.btnClone.Enabled)
             Assert.Null(dlg.grdAddComponent.SelectedObject)
         End Using
+        File.Delete(strFile)
     End Sub
 
     <Fact>

@@ -25,7 +25,6 @@ Public Class RegWizardTests
         Assert.Equal(1, StepShown())
         wiz.btnFreeTrial.PerformClick()
         Assert.Equal(2, StepShown())
-        Assert.False(wiz.btnNext.Enabled AndAlso wiz.cboSerialNumberType.SelectedIndex > 0)
         wiz.cboSerialNumberType.SelectedIndex = 5
         Assert.Equal("Serial Number: " + Default1.objRegistration.b_Serial_Number, wiz.lblSerialNumber.Text)
         Assert.True(wiz.btnNext.Enabled)

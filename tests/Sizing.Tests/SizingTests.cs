@@ -112,5 +112,6 @@ public class SizingTests : IDisposable
         Assert.Contains("Bending stress (psi)\t" + p + "\t" + g, File.ReadAllLines(file));
         form.WriteDataFile(DataFileType.Text, file);
         Assert.Contains("Teeth".PadRight(30) + "20".PadLeft(14) + "40".PadLeft(14), File.ReadAllLines(file));
+        File.Delete(file);
     }
 }
