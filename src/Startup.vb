@@ -19,6 +19,13 @@ Public Module Startup
         End If
         Default1.objOptions = New Options
         objGearTeq = New frmGearTeq
+        ' Until the licence is accepted and the trial or a registration code allows it, the wizard comes first.
+        If Not Default1.objRegistration.e_OK_to_Run Then
+            Using frm As New frmRegWizard
+                frm.ShowDialog()
+            End Using
+            If Not Default1.objRegistration.e_OK_to_Run Then Exit Sub
+        End If
         Application.Run(objGearTeq)
     End Sub
 End Module

@@ -27,6 +27,7 @@ Partial Class frmClone
         '
         'btnClone
         '
+        Me.btnClone.Enabled = False
         Me.btnClone.Location = New System.Drawing.Point(271, 425)
         Me.btnClone.Name = "btnClone"
         Me.btnClone.Size = New System.Drawing.Size(88, 32)

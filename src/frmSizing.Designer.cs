@@ -38,8 +38,8 @@ namespace GearTeq
 
         protected override void OnMouseWheel(MouseEventArgs e)
         {
-            HandledMouseEventArgs argse = (HandledMouseEventArgs)e;
-            argse.Handled = true;
+            HandledMouseEventArgs argse = e as HandledMouseEventArgs;
+            if (argse != null) argse.Handled = true;
         }
 
         private void cboAssyPositions_SelectedIndexChanged(object sender, EventArgs e)

@@ -45,6 +45,24 @@ Public Class CloneTests
     End Sub
 
     <Fact>
+    Public Sub CloneBeforeAMasterIsOpenedAddsNothing()
+        Dim objA As New Spur With {.strName = "A"}
+        Default1.colComponents.Add(objA)
+        Default1.objActiveComponent = objA
+        Using dlg As New frmClone
+            dlg.Show()
+            dlg.btnClone.PerformClick()
+            Assert.False(dlg.IsDisposed)
+        End Using
+        Assert.Equal(1, Default1.colComponents.Count)
+        Assert.Same(objA, Default1.objActiveComponent)
+        Using dlg As New frmAddInstance
+            dlg.Show()
+            Assert.Equal({"A<0>"}, dlg.cboMatingComponent.Items.Cast(Of String)())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AFileThatIsNotAComponentLeavesCloneDisabled()
         Dim strFile As String = TempFile(".gtc")
         File.WriteAllText(strFile, "not a component")

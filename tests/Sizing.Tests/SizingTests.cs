@@ -1,5 +1,7 @@
 using System;
 using System.IO;
+using System.Reflection;
+using System.Windows.Forms;
 using GearTeq;
 using Xunit;
 
@@ -89,6 +91,18 @@ public class SizingTests : IDisposable
         form.chkUseAlternativeSizingMethod.Checked = true;
         Assert.Equal(1, form.objAPSpurGear.intSpurSizingMethod);
         Assert.Equal("", form.txtFaceWidthP.Text);
+    }
+
+    [Fact]
+    public void TheWheelIsSwallowedOverTheScreenAndItsMaterialBoxWhateverArgumentsMonoPasses()
+    {
+        MethodInfo onMouseWheel = typeof(Control).GetMethod("OnMouseWheel", BindingFlags.NonPublic | BindingFlags.Instance);
+        MouseEventArgs plain = new MouseEventArgs(MouseButtons.None, 0, 5, 5, -120);
+        HandledMouseEventArgs handled = new HandledMouseEventArgs(MouseButtons.None, 0, 5, 5, -120);
+        onMouseWheel.Invoke(form, new object[] { plain });
+        onMouseWheel.Invoke(form.cboMaterials, new object[] { plain });
+        onMouseWheel.Invoke(form.cboMaterials, new object[] { handled });
+        Assert.True(handled.Handled);
     }
 
     [Fact]
