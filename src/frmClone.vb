@@ -54,6 +54,9 @@ Public Class frmClone
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim Context As New StreamingContext(StreamingContextStates.File)
             Dim Formatter = New System.Runtime.Serialization.Formatters.Soap.SoapFormatter(Nothing, Context)
+            Dim Binder As New ComponentBinder
+            Formatter.Binder = Binder
+            Formatter.SurrogateSelector = Binder
 
             Dim SerializationStream As New FileStream(OpenFileDialog1.FileName, FileMode.Open)
 
@@ -62,6 +65,8 @@ Public Class frmClone
                 grdAddComponent.SelectedObject = objCom
                 btnClone.Enabled = True
             Catch ex As Exception
+                grdAddComponent.SelectedObject = Nothing
+                MessageBox.Show("The component could not be opened.", "GearTeq", MessageBoxButtons.OK)
                 GoTo NoGood
             Finally
                 SerializationStream.Close()
@@ -73,5 +78,38 @@ NoGood:
         End If
 
     End Sub
+
+    ' A master holds one of the program's components, with its enumerations and plain values; any
+    ' other type in the file is refused. Mono's reader asks the binder only of types outside mscorlib,
+    ' so each object read is checked as a surrogate selector too.
+    Private Class ComponentBinder
+        Inherits SerializationBinder
+        Implements ISurrogateSelector
+
+        Private Shared Sub Check(ByVal typ As Type, ByVal strName As String)
+            If typ Is Nothing OrElse Not (GetType(HubBore).IsAssignableFrom(typ) OrElse typ.IsEnum OrElse typ.IsPrimitive OrElse typ Is GetType(String)) Then
+                Throw New SerializationException(strName + " is not part of a GearTeq component.")
+            End If
+        End Sub
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Dim typ As Type = If(GetType(Spur).Assembly.GetType(typeName), GetType(HubBore).Assembly.GetType(typeName))
+            Check(typ, typeName)
+            Return typ
+        End Function
+
+        Public Function GetSurrogate(ByVal type As Type, ByVal context As StreamingContext, ByRef selector As ISurrogateSelector) As ISerializationSurrogate Implements ISurrogateSelector.GetSurrogate
+            selector = Nothing
+            Check(type, type.FullName)
+            Return Nothing
+        End Function
+
+        Public Sub ChainSelector(ByVal selector As ISurrogateSelector) Implements ISurrogateSelector.ChainSelector
+        End Sub
+
+        Public Function GetNextSelector() As ISurrogateSelector Implements ISurrogateSelector.GetNextSelector
+            Return Nothing
+        End Function
+    End Class
 End Class
 End Namespace

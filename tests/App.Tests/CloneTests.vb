@@ -4,9 +4,11 @@ Public Class CloneTests
         NewProgramState()
     End Sub
 
-    ' Opens strFile with the Open Master button, answering its file dialog as a user would.
+    ' Opens strFile with the Open Master button, answering its file dialog as a user would, and the
+    ' message that a file holding no component brings.
     Private Shared Sub OpenMaster(ByVal dlg As frmClone, ByVal strFile As String)
-        Assert.True(Answer("DialogForm", Sub() dlg.btnOpen.PerformClick(), Sub(frm) PickFile(frm, strFile)))
+        Assert.True(Answer("DialogForm", Sub() Answer("MessageBoxForm", Sub() dlg.btnOpen.PerformClick(), Sub(frm) frm.Close()),
+                           Sub(frm) PickFile(frm, strFile)))
     End Sub
 
     Private Shared Function TempFile(ByVal strExtension As String) As String
@@ -62,17 +64,24 @@ Public Class CloneTests
         End Using
     End Sub
 
+    ' Neither text nor an object of another type than a component, of the program's or of mscorlib, is a master.
     <Fact>
     Public Sub AFileThatIsNotAComponentLeavesCloneDisabled()
-        Dim strFile As String = TempFile(".gtc")
-        File.WriteAllText(strFile, "not a component")
+        Dim strText As String = TempFile(".gtc")
+        File.WriteAllText(strText, "not a component")
+        Dim strRegistration As String = TempFile(".gtc")
+        WriteGtc(strRegistration, New Registration)
+        Dim strList As String = TempFile(".gtc")
+        WriteGtc(strList, New List(Of Integer) From {1})
         Using dlg As New frmClone
             dlg.Show()
-            OpenMaster(dlg, strFile)
-            Assert.False(dlg.btnClone.Enabled)
-            Assert.Null(dlg.grdAddComponent.SelectedObject)
+            For Each strFile As String In {strText, strRegistration, strList}
+                OpenMaster(dlg, strFile)
+                Assert.False(dlg.btnClone.Enabled)
+                Assert.Null(dlg.grdAddComponent.SelectedObject)
+                File.Delete(strFile)
+            Next
         End Using
-        File.Delete(strFile)
     End Sub
 
     <Fact>
