@@ -1,4 +1,3 @@
-using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.CodeDom.Compiler;
 using System.Diagnostics;
@@ -56,11 +55,9 @@ namespace GearTeq
                 {
                     Process.Start(pdfPath);
                 }
-                catch (Exception ex)
+                catch (Exception)
                 {
-                    ProjectData.SetProjectError(ex);
                     MessageBox.Show("The SpurSizing.pdf requires Adobe Acrobat.", "GearTeq", MessageBoxButtons.OK);
-                    ProjectData.ClearProjectError();
                 }
             }
             else {

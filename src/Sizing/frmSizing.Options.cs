@@ -1,6 +1,4 @@
 using System;
-using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 using System.Windows.Forms;
 
 namespace GearTeq
@@ -23,7 +21,7 @@ namespace GearTeq
 			objCursor = Startup.objGearTeq.Cursor;
 			Startup.objGearTeq.Cursor = Cursors.WaitCursor;
 
-			if (Conversions.ToBoolean(NewLateBinding.LateGet(sender, null, "Checked", new object[0], null, null, null)) == true)
+			if (((CheckBox)sender).Checked)
 			{
 				Default1.objOptions.blnShowParabolic = true;
 			}
@@ -64,9 +62,7 @@ namespace GearTeq
 			
 			
 			
-			// The property name is resolved by late binding, which ignores case, so "checked"
-			// finds Checked. The sender must expose that property.
-			if (Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(sender, null, "checked", new object[0], null, null, null), true, false))
+			if (((CheckBox)sender).Checked)
 			{
 				
 				// The pinion and gear always get the same flag value, 1 or 0, so the pair is never
@@ -102,7 +98,7 @@ namespace GearTeq
 			
 			
 			
-			if (Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(sender, null, "checked", new object[0], null, null, null), true, false))
+			if (((CheckBox)sender).Checked)
 			{
 				
 				objAPSpurGear.intUseHobTipAsMinRadius = 1;
