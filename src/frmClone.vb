@@ -27,7 +27,7 @@ Public Class frmClone
         objGearTeq.grdData.Refresh()
         objGearTeq.picScreen.Refresh()
     End Sub
-    Private Sub frmAccept_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub frmClone_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
 
         Me.grdAddComponent.Height = Me.Size.Height - 92
         'top and left properties of the buttons 

@@ -89,14 +89,14 @@ Public Class frmRegWizard
         ' shown afterwards.
         Default1.objRegistration.a_Licensing = Registration.SerialNumberType.Use_SolidWorks_serial_number
         objGearTeq.grdData.Refresh()
-        setwindow(2)
+        SetWindow(2)
 
     End Sub
 
     Private Sub btnFull_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFull.Click
         ' make the form so that it can run the full version
         m_blnFreeTrial = False
-        setwindow(2)
+        SetWindow(2)
     End Sub
 
     Private Sub cboSerialNumberType_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSerialNumberType.Click
