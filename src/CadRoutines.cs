@@ -12,7 +12,7 @@ namespace GearTeq
     /// </summary>
     [Serializable]
     [StandardModule]
-    sealed class CadRoutines
+    sealed partial class CadRoutines
     {
         // Save State Control And Constrain Mode
         private static int m_SaveState;
